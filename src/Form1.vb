@@ -187,7 +187,12 @@ Public Class Form1
         Dim target As Uri = Nothing
         ' Only absolute http or https links are opened. Any other link is ignored.
         If Uri.TryCreate(CStr(feedItems(ind).Link), UriKind.Absolute, target) AndAlso (target.Scheme = Uri.UriSchemeHttp OrElse target.Scheme = Uri.UriSchemeHttps) Then
-            Process.Start(target.AbsoluteUri)
+            ' On Unix the address goes to xdg-open: Mono cannot shell-execute a URL.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", target.AbsoluteUri)
+            Else
+                Process.Start(target.AbsoluteUri)
+            End If
         End If
     End Sub
 End Class
