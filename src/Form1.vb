@@ -91,16 +91,21 @@ Public Class Form1
                 feedItems.Add(y)
             Next
         Next
-        ' A reload always returns to the first item. SetUI(0) needs at least one item across all
-        ' feeds.
+        ' A reload always returns to the first item. With no item in any feed, SetUI(0) clears the
+        ' labels.
         c_index = 0
         SetUI(0)
     End Sub
     ''' <summary>
-    ''' ind must be from 0 to feedItems.Count - 1. Title and Description are late-bound because
-    ''' feedItems is an ArrayList.
+    ''' ind must be from 0 to feedItems.Count - 1 when there are items; with none, both labels are
+    ''' cleared. Title and Description are late-bound because feedItems is an ArrayList.
     ''' </summary>
     Sub SetUI(ByVal ind As Integer)
+        If feedItems.Count = 0 Then
+            TitleLabel.Text = ""
+            ThemedLabel2.Text = ""
+            Return
+        End If
 
         TitleLabel.Text = FixLines(feedItems(ind).Title)
         ThemedLabel2.Text = FixLines(RemoveThatStupidDiv(feedItems(ind).Description))
@@ -185,8 +190,8 @@ Public Class Form1
 
     Sub openinbrowser(ByVal ind As Integer)
         Dim target As Uri = Nothing
-        ' Only absolute http or https links are opened. Any other link is ignored.
-        If Uri.TryCreate(CStr(feedItems(ind).Link), UriKind.Absolute, target) AndAlso (target.Scheme = Uri.UriSchemeHttp OrElse target.Scheme = Uri.UriSchemeHttps) Then
+        ' Only absolute http or https links are opened. Any other link, or no item, is ignored.
+        If feedItems.Count > 0 AndAlso Uri.TryCreate(CStr(feedItems(ind).Link), UriKind.Absolute, target) AndAlso (target.Scheme = Uri.UriSchemeHttp OrElse target.Scheme = Uri.UriSchemeHttps) Then
             ' On Unix the address goes to xdg-open: Mono cannot shell-execute a URL.
             If Environment.OSVersion.Platform = PlatformID.Unix Then
                 Process.Start("xdg-open", target.AbsoluteUri)

@@ -69,7 +69,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub RefreshShowsTheChangedFeedFromItsFirstItem()
+    Public Sub RefreshShowsTheChangedFeedFromItsFirstItemOrNothingWhenItIsEmpty()
         WriteFeed("a.xml", "<title>A1</title>", "<title>A2</title>")
         Start("a.xml")
         Press("Next")
@@ -77,6 +77,14 @@ Public Class Form1Tests
         WriteFeed("a.xml", "<title>C1</title>", "<title>C2</title>")
         Press("Refresh")
         Assert.Equal("C1", form.TitleLabel.Text)
+
+        File.WriteAllText("feed.txt", "")
+        Press("Refresh")
+        Assert.Equal("", form.TitleLabel.Text)
+        For Each button In {"Last", "Next", "Previous", "First", "View more..."}
+            Press(button)
+        Next
+        Assert.Equal("", form.ThemedLabel2.Text)
     End Sub
 
     <Fact>
