@@ -51,19 +51,14 @@ Public Class Form1
     Function FixLines(ByVal text As String) As String
 
         Dim line As Integer = 0
-        Dim current_line As String = ""
-        Dim response As String = text
-        Dim index As Integer = text.Length
         Dim text2 As String = ""
         For Each c As Char In text.ToCharArray
             line += 1
             If line = linewidth Then
                 line = 0
-                current_line &= c
-                text2 &= ("" & vbCrLf) & c
+                text2 &= vbCrLf & c
             Else
                 text2 &= c
-                current_line &= c
             End If
         Next
         Return text2
