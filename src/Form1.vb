@@ -150,10 +150,10 @@ Public Class Form1
         ' Add a Thumbnail Toolbar with the custom button to the window
         TaskbarManager.Instance.ThumbnailToolbars.AddButtons(Handle, buttonFirst, buttonPrevious, buttonMarkRead, viewMore, buttonNext, buttonLast)
     End Sub
-    Function RemoveThatStupidDiv(ByVal sting As String)
+    Function RemoveThatStupidDiv(ByVal text As String)
         ' Keeps only the text before the first "<div class". A backtick already in the text cuts
         ' it off at that point too.
-        Return sting.Replace("<div class", "`").Split("`")(0)
+        Return text.Replace("<div class", "`").Split("`")(0)
     End Function
     Sub buttonFirst_click()
         c_index = 0
